@@ -62,7 +62,7 @@ Module SQL
         End Try
     End Sub
 
-    Public Function RemoveSaveGame(SQLCmd As String) As Boolean
+    Public Function RemoveSaveGame(SQLCmd As String, ID As Integer) As Boolean
         Dim RemoveSaveGameSucces As Boolean = False
         Try
             ' Closing and reopening means this delete always runs on a freshly opened connection,
@@ -72,6 +72,7 @@ Module SQL
 
             Dim cmd As SQLiteCommand = Connect.CreateCommand
             cmd.CommandText = SQLCmd
+            cmd.Parameters.AddWithValue("@ID", ID)
 
             cmd.ExecuteNonQuery()
             cmd.Dispose()

@@ -1217,6 +1217,14 @@ namespace AncientBoardGames
 					boardOff = new Bitmap(asm.GetManifestResourceStream(asm.GetName().Name + "." + "alq_field99.jpg"));
 					boardEmpty = new Bitmap(asm.GetManifestResourceStream(asm.GetName().Name + "." + "alq_field99.jpg")); 
 				}
+				waitpics = new Bitmap(asm.GetManifestResourceStream(asm.GetName().Name + "." + "alq_wait.jpg"));
+				arrows = new Bitmap(asm.GetManifestResourceStream(asm.GetName().Name + "." + "alq_arrow.jpg"));
+				tips = new Bitmap[4];
+				for(int i=0;i<tips.Length;i++)
+					tips[i] = new Bitmap(asm.GetManifestResourceStream(asm.GetName().Name + "." + "alq_tip" + i + ".jpg"));
+				messages = new Bitmap[2];
+				for(int i=0;i<messages.Length;i++)
+					messages[i] = new Bitmap(asm.GetManifestResourceStream(asm.GetName().Name + "." + "alq_message" + i + ".jpg"));
 			}
 			catch(Exception e)
 			{
