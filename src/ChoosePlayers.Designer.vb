@@ -69,6 +69,8 @@ Partial Class ChoosePlayers
         'ChoosePlayers
         '
         Me.AcceptButton = Me.btn_ok
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(290, 140)
         Me.ControlBox = False
         Me.Controls.Add(Me.lbl_red)

@@ -74,6 +74,8 @@ Partial Class SaveGame
         'SaveGame
         '
         Me.AcceptButton = Me.btn_save
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(424, 132)
         Me.ControlBox = False
         Me.Controls.Add(Me.lbl_description)

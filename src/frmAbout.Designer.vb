@@ -27,6 +27,8 @@ Partial Class frmAbout
         'frmAbout
         '
         Me.AcceptButton = Me.btn_ok
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(360, 127)
         Me.Controls.Add(Me.lbl_text)
         Me.Controls.Add(Me.btn_ok)
