@@ -168,7 +168,7 @@ namespace AncientBoardGames
 								new Rectangle(106,136,28,28),
 								new Rectangle(148,136,28,28)};
 
-		private Rectangle boardbox = new Rectangle(7,4,176,176);
+		private Rectangle boardbox = new Rectangle(0,0,240,240);
 		private Rectangle gamebox = new Rectangle(0,0,240,284);
 
 		private Rectangle rollball = new Rectangle(8,262,16,16);
@@ -255,17 +255,14 @@ namespace AncientBoardGames
 					btnCancel.Location = new Point(128,72);
 					btnCancel.Size = new Size(64,24);
 					btnCancel.Text="Cancel";
-					btnCancel.Click += new System.EventHandler(btnCancel_Click);
 					btnRegister.Font = new Font("Tahoma", 8.25f, FontStyle.Bold);
 					btnRegister.Location = new Point(56,72);
 					btnRegister.Size = new Size(64,24);
 					btnRegister.Text="Register";
-					btnRegister.Click += new System.EventHandler(btnRegister_Click);
 					txtCode.Font = new Font("Tahoma", 8.25f, FontStyle.Bold);
 					txtCode.Location = new Point(56,keyDown);
 					txtCode.Size = new Size(136, 21);
 					txtCode.Text = "Type code here";
-					txtCode.GotFocus += new System.EventHandler(EraseMessage);
 					lblMessage.Location = new Point(8,14);
 					lblMessage.Size = new Size(216, 18);
 					lblMessage.Text = "Registration";

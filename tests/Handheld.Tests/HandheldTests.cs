@@ -23,11 +23,11 @@ public class HandheldTests
 	{
 		Alquerque game = Start();
 		Get<TextBox>(game, "txtCode").Text = "1234-5678";
-		Call(game, "btnRegister_Click", null, EventArgs.Empty);
-		Call(game, "btnRegister_Click", null, EventArgs.Empty);
+		Get<Button>(game, "btnRegister").PerformClick();
+		Get<Button>(game, "btnRegister").PerformClick();
 		Assert.Equal("Registration code is not correct.", Get<Label>(game, "lblMessage").Text);
 		Assert.Equal("", Get<string>(game, "activepage"));
-		Call(game, "btnRegister_Click", null, EventArgs.Empty);
+		Get<Button>(game, "btnRegister").PerformClick();
 		Assert.True(Get<bool>(game, "demo"));
 		Assert.Equal("battle", Get<string>(game, "activepage"));
 		End(game);
@@ -39,6 +39,7 @@ public class HandheldTests
 		Alquerque game = StartPlaying();
 		Assert.True(Get<bool>(game, "demo"));
 		Assert.False(Get<bool>(game, "registerit"));
+		Assert.Equal(new[] { "Game is switched into demo mode." }, Boxes);
 		game.Refresh();
 		Assert.False(Get<bool>(game, "intro"));
 		Assert.Equal("go", Get<string>(game, "BattleStatus"));

@@ -35,9 +35,13 @@ static class Ui
 	}
 
 	/// <summary>Closes every message box that opens, noting its text.</summary>
+	static System.Windows.Forms.Timer timer;
+
 	public static void AnswerBoxes()
 	{
-		var timer = new System.Windows.Forms.Timer { Interval = 100 };
+		if(timer != null)
+			return;
+		timer = new System.Windows.Forms.Timer { Interval = 100 };
 		timer.Tick += (s, e) =>
 		{
 			foreach(Form f in Application.OpenForms.Cast<Form>().ToList())
@@ -59,6 +63,7 @@ static class Ui
 		File.Delete(folder + "alquerque1.ini");
 		if(ini != null)
 			File.WriteAllText(folder + "alquerque1.ini", ini);
+		Boxes.Clear();
 		AnswerBoxes();
 		var game = new Alquerque(true, true, "Alquerque");
 		game.Show();
@@ -69,8 +74,9 @@ static class Ui
 	public static Alquerque StartPlaying(string ini = "H\nH\n1\n1\n5\n")
 	{
 		Alquerque game = Start(ini);
-		Call(game, "btnCancel_Click", null, EventArgs.Empty);
-		Set(game, "MessageId", -1); // the start message is dismissed
+		Get<Button>(game, "btnCancel").PerformClick();
+		Thread.Sleep(200); // the start message is on screen, then dismissed
+		Set(game, "MessageId", -1);
 		return game;
 	}
 
