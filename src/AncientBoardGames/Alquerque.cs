@@ -876,7 +876,8 @@ namespace AncientBoardGames
 
 		/// <summary>
 		/// Leaves registration. The controls are moved off the visible area rather than removed,
-		/// and clearing registerit hands painting back to OnPaint.
+		/// and disabled so that the keypad reaches the form; clearing registerit hands painting back
+		/// to OnPaint.
 		/// </summary>
 		private void SetFormFull()
 		{
@@ -894,6 +895,8 @@ namespace AncientBoardGames
 				this.MaximizeBox = false;
 				this.MinimizeBox = false;
 				this.WindowState = FormWindowState.Maximized;
+				txtCode.Enabled = btnRegister.Enabled = btnCancel.Enabled = false;
+				this.Focus();
 		}
 		
 		#region Registration_events

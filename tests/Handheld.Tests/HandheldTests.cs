@@ -155,6 +155,7 @@ public class HandheldTests
 		Alquerque game = StartPlaying();
 		Set(game, "KeyMarkerRow", 2);
 		Set(game, "KeyMarkerCol", 1);
+		Assert.False(Get<Button>(game, "btnCancel").CanFocus);
 		Call(game, "OnKeyDown", new KeyEventArgs(Keys.Enter));
 		Assert.Equal("F", Get<string>(game, "KeysActive"));
 		Call(game, "OnKeyDown", new KeyEventArgs(Keys.Enter));
