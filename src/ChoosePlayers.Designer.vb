@@ -71,7 +71,7 @@ Partial Class ChoosePlayers
         Me.AcceptButton = Me.btn_ok
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(290, 140)
+        Me.ClientSize = New System.Drawing.Size(290, 150)
         Me.ControlBox = False
         Me.Controls.Add(Me.lbl_red)
         Me.Controls.Add(Me.txt_red)

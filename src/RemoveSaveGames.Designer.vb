@@ -68,7 +68,7 @@ Partial Class RemoveSaveGames
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(547, 240)
+        Me.ClientSize = New System.Drawing.Size(547, 250)
         Me.ControlBox = False
         Me.Controls.Add(Me.lbl_batch_list)
         Me.Controls.Add(Me.lv)
