@@ -9,14 +9,8 @@ Module SimMod
     ''' GetPawnInx read over SimPawns.
     ''' </summary>
     Public Function GetSimPawnInx(ByRef Pb As PictureBox) As Integer
-        Dim Inx As Integer = -1
-        For i = 0 To SimPawns.Length - 1
-            If SimPawns(i).MyCurrentLocation.Name = Pb.Name Then
-                Inx = i
-                Exit For
-            End If
-        Next
-        Return Inx
+        Dim Name As String = Pb.Name
+        Return Array.FindIndex(SimPawns, Function(p) p.MyCurrentLocation.Name = Name)
     End Function
 
     ''' <summary>
