@@ -90,26 +90,24 @@ Module Ui
             pb.Image = Nothing
             pb.Tag = ""
         Next
-        Dim Inx As Integer = 12
-        For Each name In reds.Split(","c).Where(Function(n) n <> "")
-            Put(Inx, name)
-            Inx += 1
-        Next
-        For i = Inx To 23
-            Pawns(i).MyCurrentLocation = Frm().WasteBin
-        Next
-        Inx = 0
-        For Each name In yellows.Split(","c).Where(Function(n) n <> "")
-            Put(Inx, name)
-            Inx += 1
-        Next
-        For i = Inx To 11
-            Pawns(i).MyCurrentLocation = Frm().WasteBin
-        Next
+        PutAll(reds, 12, 23)
+        PutAll(yellows, 0, 11)
         KilledPawns = Nothing
         GameStage = "Running"
         CurrentPlayer = toMove
         AnalyseMe(PlayerSequence(toMove).myColor)
+    End Sub
+
+    ''' <summary>Puts pawns from first on the named cells, and the rest up to last in WasteBin.</summary>
+    Private Sub PutAll(names As String, first As Integer, last As Integer)
+        Dim Inx As Integer = first
+        For Each name In names.Split(","c).Where(Function(n) n <> "")
+            Put(Inx, name)
+            Inx += 1
+        Next
+        For i = Inx To last
+            Pawns(i).MyCurrentLocation = Frm().WasteBin
+        Next
     End Sub
 
     Private Sub Put(Inx As Integer, name As String)
