@@ -164,9 +164,9 @@ namespace AncientBoardGames
 								new Rectangle(204,163,28,32),
 								new Rectangle(80,212,28,52),
 								new Rectangle(108,212,28,52),
-								new Rectangle(64,136,28,28),
-								new Rectangle(106,136,28,28),
-								new Rectangle(148,136,28,28)};
+								new Rectangle(64,96,28,28),
+								new Rectangle(106,96,28,28),
+								new Rectangle(148,96,28,28)};
 
 		private Rectangle boardbox = new Rectangle(0,0,240,240);
 		private Rectangle gamebox = new Rectangle(0,0,240,284);
@@ -551,6 +551,7 @@ namespace AncientBoardGames
 				// SND_MEMORY plays from the byte array itself and SND_ASYNC returns at once; the
 				// sleep keeps the welcome picture on screen.
 				WCE_PlaySoundBytes(sound, IntPtr.Zero, (int)(Flags.SND_MEMORY | Flags.SND_ASYNC));
+				Application.DoEvents();
 				Thread.Sleep(800);
 
 				Rectangle w = Screen.PrimaryScreen.WorkingArea;
@@ -846,6 +847,7 @@ namespace AncientBoardGames
 			imageattributes.SetColorKey(tips[ToolTipsId].GetPixel(0,0), tips[ToolTipsId].GetPixel(0,0));
 			g.DrawImage(tips[ToolTipsId], new Rectangle(x, y, 130, 68), 0, 0, 130, 68, GraphicsUnit.Pixel, imageattributes);
 			g.Dispose();
+			Application.DoEvents();
 			Thread.Sleep(600);
 			ToolTipsTimer.Enabled = false;
 			NoActionMouseUp = true;
@@ -862,6 +864,7 @@ namespace AncientBoardGames
 			if(i < 4)
 			{
 				g.DrawImage(new Bitmap(asm.GetManifestResourceStream(asm.GetName().Name + "." + "alq_menu.jpg")), boxes[i], boxes[i].Left, boxes[i].Top, boxes[i].Width, boxes[i].Height, GraphicsUnit.Pixel, imageAttributes);
+				Application.DoEvents();
 				Thread.Sleep(150);
 				g.DrawImage(boardOff, boxes[i], boxes[i].Left, boxes[i].Top, boxes[i].Width, boxes[i].Height, GraphicsUnit.Pixel, imageAttributes);
 				if(KeysActive == "")
@@ -1426,6 +1429,7 @@ namespace AncientBoardGames
 					activepage = "battle";
 					Graphics s = this.CreateGraphics();
 					s.DrawImage(whiteone, setupboxes[10], setupboxes[10], GraphicsUnit.Pixel);
+					Application.DoEvents();
 					Thread.Sleep(200);
 					s.Dispose();
 
@@ -1450,6 +1454,7 @@ namespace AncientBoardGames
 				   DoPause = false;
 				   Graphics g = this.CreateGraphics();
 				   g.DrawImage(whiteone, setupboxes[11], setupboxes[11], GraphicsUnit.Pixel);
+				   Application.DoEvents();
 				   Thread.Sleep(200);
 				   g.Dispose();
 
@@ -2039,11 +2044,7 @@ namespace AncientBoardGames
 						MustMove = false;
 						Marked = "";
 						if(Winner(BattleField) != "")
-						{
 							BattleStatus = "done";
-							wait.Enabled = false;
-							return;
-						}
 
 						if(BattleStatus == "go")
 						{
@@ -2082,11 +2083,7 @@ namespace AncientBoardGames
 					MustMove = false;
 					Marked = "";
 					if(Winner(BattleField) != "")
-					{
 						BattleStatus = "done";
-						wait.Enabled = false;
-						return;
-					}
 
 					if(BattleStatus == "go")
 					{

@@ -119,7 +119,11 @@ public class HandheldTests
 		Assert.Equal("setup", Get<string>(game, "activepage"));
 		Call(game, "SetupClick", 5);
 		Call(game, "SetupClick", 9);
-		Call(game, "SetupClick", 13);
+		foreach(int box in new[] { 12, 14, 13 }) // a tap on a board size changes no side
+		{
+			System.Drawing.Rectangle size = Get<System.Drawing.Rectangle[]>(game, "setupboxes")[box];
+			Call(game, "OnMouseDown", new MouseEventArgs(MouseButtons.Left, 1, size.X + size.Width / 2, size.Y + size.Height / 2, 0));
+		}
 		Call(game, "SetupClick", 10);
 		Assert.Equal(7, Get<string[,]>(game, "BattleField").GetLength(0));
 		Assert.Equal("C", Get<string>(game, "Amenhotep"));
@@ -175,7 +179,16 @@ public class HandheldTests
 		Board(game, ".....", ".....", ".TA..", ".....", ".....");
 		Call(game, "DoMoves", "2123");
 		Assert.Equal("done", Get<string>(game, "BattleStatus"));
+		Assert.Equal(0, Get<int>(game, "MessageId"));
 		Tap(game, 0, 0);
+		Assert.Equal(-1, Get<int>(game, "MessageId"));
+		Tap(game, 0, 0);
+		Assert.Equal(0, Get<int>(game, "MessageId"));
+		End(game);
+		game = StartPlaying("H\nC\n1\n0\n5\n");
+		Board(game, ".....", ".....", ".TA..", ".....", ".....");
+		Set(game, "WhoMove", "A");
+		Call(game, "DoMoves", "2220");
 		Assert.Equal(0, Get<int>(game, "MessageId"));
 		End(game);
 	});
