@@ -165,10 +165,12 @@ Module Init
         If MoveHistory IsNot Nothing Then
             Erase MoveHistory
         End If
+        KilledPawns = Nothing
 
         RollBackPossible = False
         ' -1 marks an empty move history.
         MoveHistoryInx = -1
+        KilledPawnInx = -1
         CurrentPlayer = 0
 
         InitPawns()

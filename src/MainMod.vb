@@ -3,7 +3,7 @@ Module MainMod
 
     Public Sub BepaalWieErBegint()
         'firstly, bring dice to top
-        graphics.Dice_Panel.Parent = Form.ActiveForm
+        graphics.Dice_Panel.Parent = MainFrm
         graphics.Dice_Panel.Location = New Point(632, 377)
         graphics.Dice_Panel.BringToFront()
         Select Case PlayerSequence(CurrentPlayer).myColor

@@ -429,6 +429,7 @@ Public Class Rollback
         ' If every entry was revived, KilledPawns becomes Nothing rather than an empty array,
         ' which is what the Nothing test in MakeRestorePoint expects.
         Init.KilledPawns = FailedPawnsRecord
+        Init.KilledPawnInx = RecInx
         If Init.Debugrun Then MainMod.WriteLog("[RollBack-ReviveKilledPawns] einde")
     End Sub
 

@@ -464,6 +464,7 @@ Module SQL
                     End If
                 End If
             End While
+            KilledPawnInx = If(KilledPawns Is Nothing, -1, KilledPawns.Length - 1)
             Succes = True
             cmd.Dispose()
             dr.Close()

@@ -27,6 +27,7 @@ Public Class DesktopTests
                 Assert.Equal("Ann", PlayerSequence(0).myAlias)
                 Assert.Equal(HumanOpponent, PlayerSequence(1).myTypeOfPlayer)
                 Assert.Equal("Ann throw the dice.", My.MyProject.Forms.graphics.txt_info.Text)
+                Assert.Same(Frm(), My.MyProject.Forms.graphics.Dice_Panel.Parent)
                 Assert.Equal("pb_A01", Pawns(0).MyCurrentLocation.Name)
 
                 Drop("D03", "C03")
@@ -165,6 +166,23 @@ Public Class DesktopTests
                 Assert.Null(MoveHistory)
                 Assert.Null(KilledPawns)
                 Assert.Equal(1, CurrentPlayer)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub UndoAfterANewGameRevivesOnlyThisGamesPawn()
+        Run(Sub()
+                Place("D03,B04", "A04")
+                Drop("D03", "C03")
+                Drop("A04", "C04")
+                Initplayers()
+                SetUpNewGame()
+                GameStage = "Running"
+                Drop("D03", "C03")
+                Dim before As String = Board()
+                Drop("B03", "D03")
+                Undo(0)
+                Assert.Equal(before, Board())
             End Sub)
     End Sub
 

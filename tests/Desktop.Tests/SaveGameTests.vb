@@ -2,9 +2,13 @@ Public Class SaveGameTests
 
     ''' <summary>A game with two moves and one capture, saved through File > Save Current Game.</summary>
     Private Function SavedGame(description As String) As Integer
-        Place("B03,E01", "A03", 1)
+        Place("B03,E01", "A03,A01", 1)
         Drop("A03", "C03")
         Drop("E01", "D01")
+        Return SaveCurrentGame(description)
+    End Function
+
+    Private Function SaveCurrentGame(description As String) As Integer
         Dim save As SaveGame = My.MyProject.Forms.SaveGame
         OnDialog = Sub(f)
                        save.txt_description.Text = description
@@ -49,6 +53,25 @@ Public Class SaveGameTests
                 Assert.Equal("Running", GameStage)
                 Assert.Equal(1, CurrentPlayer)
                 Assert.Equal("pb_C05", Cell("pb_D01").Tag)
+                Drop("C03", "D02")
+                Drop("D01", "D03")
+                Undo(3)
+                Assert.Equal("pb_B03", Pawns(12).MyCurrentLocation.Name)
+                Assert.Equal("pb_A03", Pawns(0).MyCurrentLocation.Name)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AnUndoneCaptureMadeAgainIsSaved()
+        Run(Sub()
+                Place("B03,D03,E03", "A03,A01", 1)
+                Drop("A03", "C03")
+                Drop("D03", "B03")
+                Undo(0)
+                Drop("D03", "B03")
+                Dim ID As Integer = SaveCurrentGame("capture made again")
+                Assert.Equal("capture made again", SQL.Get_String("select DESCRIPTION from SaveGames where ID=" & ID))
+                Assert.Equal(2, Count("select count(*) from KilledPawns where GME_ID=" & ID))
             End Sub)
     End Sub
 

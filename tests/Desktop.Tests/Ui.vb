@@ -92,7 +92,6 @@ Module Ui
         Next
         PutAll(reds, 12, 23)
         PutAll(yellows, 0, 11)
-        KilledPawns = Nothing
         GameStage = "Running"
         CurrentPlayer = toMove
         AnalyseMe(PlayerSequence(toMove).myColor)
@@ -119,6 +118,19 @@ Module Ui
     ''' <summary>The pawn drop a user makes by drag and drop.</summary>
     Public Sub Drop(source As String, destination As String)
         DoBoardDragDrop(Nothing, Nothing, Cell("pb_" & source), Cell("pb_" & destination))
+    End Sub
+
+    ''' <summary>Undo without a restore point, from the newest move down to the given row of the list.</summary>
+    Public Sub Undo(row As Integer)
+        Dim form As Rollback = My.MyProject.Forms.Rollback
+        form.Show()
+        form.lv.Items(row).Selected = True
+        form.chk_restorepoint.Checked = False
+        Try
+            form.btn_undo.PerformClick()
+        Finally
+            form.Close()
+        End Try
     End Sub
 
     Public Function Count(sqlText As String) As Integer
