@@ -551,7 +551,7 @@ namespace AncientBoardGames
 				// SND_MEMORY plays from the byte array itself and SND_ASYNC returns at once; the
 				// sleep keeps the welcome picture on screen.
 				WCE_PlaySoundBytes(sound, IntPtr.Zero, (int)(Flags.SND_MEMORY | Flags.SND_ASYNC));
-				Application.DoEvents();
+				ShowDrawing();
 				Thread.Sleep(800);
 
 				Rectangle w = Screen.PrimaryScreen.WorkingArea;
@@ -847,7 +847,7 @@ namespace AncientBoardGames
 			imageattributes.SetColorKey(tips[ToolTipsId].GetPixel(0,0), tips[ToolTipsId].GetPixel(0,0));
 			g.DrawImage(tips[ToolTipsId], new Rectangle(x, y, 130, 68), 0, 0, 130, 68, GraphicsUnit.Pixel, imageattributes);
 			g.Dispose();
-			Application.DoEvents();
+			ShowDrawing();
 			Thread.Sleep(600);
 			ToolTipsTimer.Enabled = false;
 			NoActionMouseUp = true;
@@ -864,7 +864,7 @@ namespace AncientBoardGames
 			if(i < 4)
 			{
 				g.DrawImage(new Bitmap(asm.GetManifestResourceStream(asm.GetName().Name + "." + "alq_menu.jpg")), boxes[i], boxes[i].Left, boxes[i].Top, boxes[i].Width, boxes[i].Height, GraphicsUnit.Pixel, imageAttributes);
-				Application.DoEvents();
+				ShowDrawing();
 				Thread.Sleep(150);
 				g.DrawImage(boardOff, boxes[i], boxes[i].Left, boxes[i].Top, boxes[i].Width, boxes[i].Height, GraphicsUnit.Pixel, imageAttributes);
 				if(KeysActive == "")
@@ -874,6 +874,16 @@ namespace AncientBoardGames
 				}
 			}
 			g.Dispose();
+		}
+
+		/// <summary>
+		/// Sends what was just drawn to the screen before a sleep. Under Mono a drawing waits in the
+		/// X connection's buffer until a request waits for the X server's answer; reading the cursor
+		/// position is such a request, and unlike Application.DoEvents it runs no queued event.
+		/// </summary>
+		private void ShowDrawing()
+		{
+			Point p = Cursor.Position;
 		}
 		#endregion
 
@@ -1429,7 +1439,7 @@ namespace AncientBoardGames
 					activepage = "battle";
 					Graphics s = this.CreateGraphics();
 					s.DrawImage(whiteone, setupboxes[10], setupboxes[10], GraphicsUnit.Pixel);
-					Application.DoEvents();
+					ShowDrawing();
 					Thread.Sleep(200);
 					s.Dispose();
 
@@ -1454,7 +1464,7 @@ namespace AncientBoardGames
 				   DoPause = false;
 				   Graphics g = this.CreateGraphics();
 				   g.DrawImage(whiteone, setupboxes[11], setupboxes[11], GraphicsUnit.Pixel);
-				   Application.DoEvents();
+				   ShowDrawing();
 				   Thread.Sleep(200);
 				   g.Dispose();
 
