@@ -366,6 +366,22 @@ namespace AncientBoardGames
 			Moves = 0;
 			BattleField = new string[Rows, Rows];
 
+			// The pictures and drawing surfaces of the previous game are released before new ones
+			// are made.
+			if(ScreenOff != null)
+			{
+				ScreenOff.Dispose();
+				ScreenOn.Dispose();
+				boardOff.Dispose();
+				boardEmpty.Dispose();
+				players.Dispose();
+				waitpics.Dispose();
+				arrows.Dispose();
+				foreach(Bitmap picture in tips)
+					picture.Dispose();
+				foreach(Bitmap picture in messages)
+					picture.Dispose();
+			}
 			LoadImages();
 
 			// The top-left pixel of the piece sheet is the transparent colour for every piece and
@@ -589,37 +605,42 @@ namespace AncientBoardGames
 		}
 
 		/// <summary>
-		/// Runs on its own thread. It draws message MessageId over the board, waits a second, then
-		/// repaints without it. If a tap in the meantime clears MessageId in OnMouseDown, no
-		/// repaint is done here.
+		/// Runs on its own thread. It has the UI thread, which owns the form, draw message MessageId
+		/// over the board, waits a second, then has it repaint without it. If a tap in the meantime
+		/// clears MessageId in OnMouseDown, nothing more is drawn here.
 		/// </summary>
 		private void MessageThread()
 		{
-			try
+			this.Invoke(new MethodInvoker(delegate
 			{
-				Graphics g = this.CreateGraphics();
-				ImageAttributes imageattributes = new ImageAttributes();
-				imageattributes.SetColorKey(messages[MessageId].GetPixel(0,0), messages[MessageId].GetPixel(0,0));
-				if(Edition == 1)
+				if(MessageId == -1)
+					return;
+				try
 				{
-					g.DrawImage(messages[MessageId], new Rectangle(keyDown, 97, 130, 68), 0, 0, 130, 68, GraphicsUnit.Pixel, imageattributes);
+					Graphics g = this.CreateGraphics();
+					ImageAttributes imageattributes = new ImageAttributes();
+					imageattributes.SetColorKey(messages[MessageId].GetPixel(0,0), messages[MessageId].GetPixel(0,0));
+					if(Edition == 1)
+					{
+						g.DrawImage(messages[MessageId], new Rectangle(keyDown, 97, 130, 68), 0, 0, 130, 68, GraphicsUnit.Pixel, imageattributes);
+					}
+					if(Edition == 2)
+					{
+						g.DrawImage(messages[MessageId], new Rectangle(55, 124, 130, 68), 0, 0, 130, 68, GraphicsUnit.Pixel, imageattributes);
+					}
+					g.Dispose();
 				}
-				if(Edition == 2)
+				catch(Exception e)
 				{
-					g.DrawImage(messages[MessageId], new Rectangle(55, 124, 130, 68), 0, 0, 130, 68, GraphicsUnit.Pixel, imageattributes);
+					MessageBox.Show("Show message : " + e.Message , MessageBoxCaption);
+					Application.Exit();
 				}
-				g.Dispose();
-			}
-			catch(Exception e)
-			{
-				MessageBox.Show("Show message : " + e.Message , MessageBoxCaption);
-				Application.Exit();
-			}
+			}));
 			Thread.Sleep(1000);
 			if(MessageId != -1)
 			{
 				MessageId = -1;
-				this.Refresh();
+				this.Invoke(new MethodInvoker(this.Refresh));
 			}
 		}
 
@@ -628,6 +649,8 @@ namespace AncientBoardGames
 			if(MessageId == -1) 
 				return;
 			Thread ShowMessage = new Thread(new ThreadStart(this.MessageThread));
+			// A message still waiting when the program ends does not keep it running.
+			ShowMessage.IsBackground = true;
 			ShowMessage.Start();
 		}
 
@@ -670,7 +693,11 @@ namespace AncientBoardGames
 			{
 				Graphics g = this.CreateGraphics();
 
-				g.DrawImage(new Bitmap(asm.GetManifestResourceStream(asm.GetName().Name + "." + "alq_rules.jpg")), 0, 0);
+				Stream rules = asm.GetManifestResourceStream(asm.GetName().Name + "." + "alq_rules.jpg");
+				Bitmap picture = new Bitmap(rules);
+				g.DrawImage(picture, 0, 0);
+				picture.Dispose();
+				rules.Dispose();
 
 				g.Dispose();
 			}
@@ -863,7 +890,11 @@ namespace AncientBoardGames
 			Graphics g = this.CreateGraphics();
 			if(i < 4)
 			{
-				g.DrawImage(new Bitmap(asm.GetManifestResourceStream(asm.GetName().Name + "." + "alq_menu.jpg")), boxes[i], boxes[i].Left, boxes[i].Top, boxes[i].Width, boxes[i].Height, GraphicsUnit.Pixel, imageAttributes);
+				Stream menu = asm.GetManifestResourceStream(asm.GetName().Name + "." + "alq_menu.jpg");
+				Bitmap picture = new Bitmap(menu);
+				g.DrawImage(picture, boxes[i], boxes[i].Left, boxes[i].Top, boxes[i].Width, boxes[i].Height, GraphicsUnit.Pixel, imageAttributes);
+				picture.Dispose();
+				menu.Dispose();
 				ShowDrawing();
 				Thread.Sleep(150);
 				g.DrawImage(boardOff, boxes[i], boxes[i].Left, boxes[i].Top, boxes[i].Width, boxes[i].Height, GraphicsUnit.Pixel, imageAttributes);
@@ -2650,7 +2681,10 @@ namespace AncientBoardGames
 					           								field[row+rowstep*2,col+colstep*2] = player;
 					           								field[row,col] = "";
 															field[row+rowstep,col+colstep] = "";
-					           								int i = MinMax(field, player, alpha, beta, depth , row+rowstep*2, col+colstep*2, ref moves);
+															// Each continuation collects its own further landing squares, so a
+															// branch that is not chosen leaves nothing in moves.
+															string chainmoves = "";
+					           								int i = MinMax(field, player, alpha, beta, depth , row+rowstep*2, col+colstep*2, ref chainmoves);
 															// Undo the trial move so the next sibling sees the
 															// board as it was.
 															field[row+rowstep*2,col+colstep*2] = "";
@@ -2666,14 +2700,14 @@ namespace AncientBoardGames
 																// move being chosen. Their landing squares go into
 																// moves so DoMoves can replay the whole chain.
 																if(depth == 0 && eatseries != -1)
-																	markmoves = (row+rowstep*2).ToString() + (col+colstep*2).ToString(); //First marked move
+																	markmoves = (row+rowstep*2).ToString() + (col+colstep*2).ToString() + chainmoves; //First marked move
 																alpha = i;
 															}
 															//if its worth move on
 					           								if(alpha >= beta)
 					           								{
 																if(depth == 0 && eatseries != -1)
-																	moves = moves + (row+rowstep*2).ToString() + (col+colstep*2).ToString();
+																	moves = moves + (row+rowstep*2).ToString() + (col+colstep*2).ToString() + chainmoves;
 					           									return beta;
 															}
 											

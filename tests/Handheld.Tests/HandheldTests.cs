@@ -88,6 +88,11 @@ public class HandheldTests
 		int before = Get<int>(game, "waitid");
 		Call(game, "ShowHourglass", null, EventArgs.Empty);
 		Assert.Equal((before + 1) % 9, Get<int>(game, "waitid"));
+		// A chain that forks at its first landing, each branch going on: only the longer branch is played.
+		Board(game, "TA.A.", "..A.A", ".....", "..A..", "...A.");
+		Set(game, "WhoMove", "T");
+		Call(game, "GetBestMove");
+		Assert.Equal("0002224244", Get<string>(game, "BestMoveLine").Split(' ')[0]);
 		End(game);
 	});
 
@@ -184,6 +189,15 @@ public class HandheldTests
 		Assert.Equal(-1, Get<int>(game, "MessageId"));
 		Tap(game, 0, 0);
 		Assert.Equal(0, Get<int>(game, "MessageId"));
+		Control.CheckForIllegalCrossThreadCalls = true; // the message is drawn and taken down by the form's own thread
+		for(int i = 0; i < 30; i++)
+		{
+			Application.DoEvents();
+			Thread.Sleep(50);
+		}
+		Control.CheckForIllegalCrossThreadCalls = false;
+		Assert.Equal(-1, Get<int>(game, "MessageId"));
+		Assert.DoesNotContain(Boxes, b => b.StartsWith("Show message"));
 		End(game);
 		game = StartPlaying("H\nC\n1\n0\n5\n");
 		Board(game, ".....", ".....", ".TA..", ".....", ".....");

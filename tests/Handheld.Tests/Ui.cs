@@ -80,9 +80,10 @@ static class Ui
 		return game;
 	}
 
-	/// <summary>Stops the game's timers and closes it.</summary>
+	/// <summary>Takes down any message, as a tap does, stops the game's timers and closes it.</summary>
 	public static void End(Alquerque game)
 	{
+		Set(game, "MessageId", -1);
 		foreach(FieldInfo f in typeof(Alquerque).GetFields(BindingFlags.NonPublic | BindingFlags.Instance))
 			if(f.FieldType == typeof(System.Windows.Forms.Timer))
 				((System.Windows.Forms.Timer)f.GetValue(game)).Enabled = false;
