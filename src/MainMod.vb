@@ -43,10 +43,12 @@ Module MainMod
                     ' board cells are named "pb_" plus three characters. Anything shorter is
                     ' treated as empty.
                     If Pawns(Inx).Route.Length >= 6 Then temp = Pawns(Inx).Route
+                    ' Of a capture chain only the first landing cell takes the drop; each further
+                    ' jump is a drop of its own.
                     If Pawns(Inx).KillSteps.Length >= 6 And temp.Length >= 6 Then
-                        temp &= "," & Pawns(Inx).KillSteps
+                        temp &= "," & Left(Pawns(Inx).KillSteps, 6)
                     ElseIf Pawns(Inx).KillSteps.Length >= 6 And temp.Length = 0 Then
-                        temp = Pawns(Inx).KillSteps
+                        temp = Left(Pawns(Inx).KillSteps, 6)
                     End If
                     ' When temp is empty, Split yields one empty entry. The lookup finds no
                     ' control, the AllowDrop assignment throws, and the Catch swallows it, so no
@@ -171,6 +173,8 @@ Module MainMod
             'can the mover kill more?
             If PawnCanKill(pbSourceInx) And PlayerSequence(CurrentPlayer).myTypeOfPlayer = "Human Opponent" Then
                 'yes, we must set a flag to say that current user can forgo his 2 strike move.
+                ' The next drop starts from the landing cell, so its routes are worked out anew.
+                AnalyseMe(PlayerSequence(CurrentPlayer).myColor)
                 UserCanForgoNextMove = True
                 MainFrm.forgo_move.Enabled = True
                 MainFrm.forgo_move.Image = graphics.forgo_move_enabled.Image

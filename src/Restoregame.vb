@@ -146,8 +146,12 @@ Public Class Restoregame
             Exit Sub
         End If
 
+        ' The last-move labels and removed pawns of the game on the board before do not carry over.
+        MainFrm.red_moves.Text = ""
+        MainFrm.yellow_moves.Text = ""
         If MoveHistory Is Nothing Then
             MoveHistoryInx = -1
+            KilledPawns = Nothing
             KilledPawnInx = -1
             RedMoveCount = 0
             YellowMoveCount = 0

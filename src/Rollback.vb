@@ -196,6 +196,9 @@ Public Class Rollback
         Dim FirstPawnInx As Integer
         Dim LastPawnInx As Integer
 
+        ' Nothing happens without a move chosen in the list, so no restore point is made either.
+        If lv.SelectedItems.Count = 0 Then Exit Sub
+
         'Start Restore Point if required. Stop if wrong.
         'Check Input screen please. Only if checkbox = checked!!
 
@@ -209,7 +212,7 @@ Public Class Rollback
                 ErrorMsg = ""
                 MakeRestorePoint(RestorepointOK, ErrorMsg)
                 If RestorepointOK = False Then
-                    Select Case MsgBox("Failed to make a restorepoint: " & vbCrLf & ErrorMsg & vbCrLf & "Continue with Rollback anyway?", MsgBoxStyle.Question & MsgBoxStyle.YesNo, "Rollback says:")
+                    Select Case MsgBox("Failed to make a restorepoint: " & vbCrLf & ErrorMsg & vbCrLf & "Continue with Rollback anyway?", MsgBoxStyle.Question Or MsgBoxStyle.YesNo, "Rollback says:")
                         Case MsgBoxResult.Ok
                         ' Yes or OK continues without a restore point. Any other answer cancels
                         ' before the board is touched.
@@ -316,6 +319,9 @@ Public Class Rollback
             ' gives i = 4 and 5, and length 1 gives i = 0 only.
             If Init.MoveHistory.Length = 1 Then
                 FirstPawnInx = 1
+                ' Only one colour has a move left; the other colour's last-move label is emptied.
+                MainFrm.red_moves.Text = ""
+                MainFrm.yellow_moves.Text = ""
             Else
                 If Init.MoveHistory.Length >= 1 Then
                     FirstPawnInx = 2
@@ -357,6 +363,8 @@ Public Class Rollback
                 CurrentPlayer = i
             End If
         Next
+        ' The side to move plays from the rolled-back board, so its routes are worked out anew.
+        AnalyseMe(PlayerSequence(CurrentPlayer).myColor)
 
         'Show colored border for new playersequence
         Select Case PlayerSequence(Init.CurrentPlayer).myColor

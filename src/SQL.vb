@@ -35,6 +35,9 @@ Module SQL
 
                 Restoregame.lv.Items.Add(myLVI)
             End While
+            cmd.Dispose()
+            dr.Close()
+            dr.Dispose()
 
             ' With no saved games the list stays empty, and the detail fields and the restore
             ' button are left exactly as they were.
@@ -213,8 +216,8 @@ Module SQL
             ' the caller only sees False.
             For Idx As Integer = 0 To KilledPawns.Length - 1
 
-                Dim Source As String = MoveHistory(Idx).Source.Name
-                Dim Destination As String = MoveHistory(Idx).Destination.Name
+                Dim Source As String = MoveHistory(KilledPawns(Idx).MoveInx).Source.Name
+                Dim Destination As String = MoveHistory(KilledPawns(Idx).MoveInx).Destination.Name
 
                 sqlend = CStr(Idx) + "," +
                     CStr(KilledPawns(Idx).MoveInx) + "," +
@@ -626,7 +629,7 @@ Module SQL
             If Connect.State = ConnectionState.Open Then Connect.Close()
         Catch ex As Exception
             MsgBox("[GME_SEQ1_NEXTVAL] error: " + ex.Message, MsgBoxStyle.Exclamation, "The Game says:")
-            GME_SEQ1_NEXTVAL = -1
+            NextVal = -1
         End Try
         Return NextVal
 

@@ -92,12 +92,18 @@ Public Class DesktopTests
     Public Sub CaptureRemovesTheJumpedPawnAndAChainMayBeForgone()
         Run(Sub()
                 Place("B03,D03", "A03", 1)
+                DoBoardMouseDown(Cell("pb_A03"), New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
+                Assert.True(Cell("pb_C03").AllowDrop)
+                Assert.False(Cell("pb_E03").AllowDrop) ' the chain's last landing is a later drop
                 Drop("A03", "C03")
                 Assert.Equal("WasteBin", Pawns(12).MyCurrentLocation.Name)
                 Assert.Equal("", Cell("pb_B03").Tag)
                 Assert.Equal(1, MoveHistory(0).KillCount)
                 Assert.True(Frm().forgo_move.Enabled)
                 Assert.Equal(1, CurrentPlayer)
+                DoBoardMouseDown(Cell("pb_C03"), New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
+                Assert.True(Cell("pb_E03").AllowDrop)
+                Assert.False(Cell("pb_A04").AllowDrop) ' next to where the pawn stood before
                 Click(Frm(), "forgo_move_Click")
                 Assert.Equal(0, CurrentPlayer)
                 Assert.False(Frm().forgo_move.Enabled)
@@ -150,6 +156,12 @@ Public Class DesktopTests
                 Drop("E01", "D01")
                 Dim undo As Rollback = My.MyProject.Forms.Rollback
                 undo.Show()
+                Dim saves As Integer = Count("select count(*) from SaveGames")
+                undo.lv.SelectedItems.Clear()
+                undo.chk_restorepoint.Checked = True
+                undo.btn_undo.PerformClick()
+                Assert.Equal(saves, Count("select count(*) from SaveGames"))
+                Assert.Equal("pb_D01", Pawns(13).MyCurrentLocation.Name)
                 undo.lv.Items(1).Selected = True
                 undo.chk_restorepoint.Checked = True
                 undo.Txt_Description.Text = ""
@@ -166,6 +178,8 @@ Public Class DesktopTests
                 Assert.Null(MoveHistory)
                 Assert.Null(KilledPawns)
                 Assert.Equal(1, CurrentPlayer)
+                DoBoardMouseDown(Cell("pb_A03"), New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
+                Assert.True(Cell("pb_C03").AllowDrop)
             End Sub)
     End Sub
 

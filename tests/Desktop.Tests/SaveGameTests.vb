@@ -33,6 +33,15 @@ Public Class SaveGameTests
                 Assert.Equal(1, Count("select count(*) from KilledPawns where GME_ID=" & ID))
                 Assert.Equal(ID, SavedGame(""))
                 Assert.Contains("Please give this save game a description first.", Boxes)
+                Place("B03,E01", "A03,A01", 1)
+                SaveCurrentGame("no moves")
+                Drop("A03", "C03")
+                GameStage = "Idle"
+                OnDialog = Sub(f) CType(f, Restoregame).btn_restore.PerformClick()
+                Click(Frm(), "ToolStripMenuItem5_Click")
+                ID = SaveCurrentGame("loaded without moves")
+                Assert.Equal("loaded without moves", SQL.Get_String("select DESCRIPTION from SaveGames where ID=" & ID))
+                Assert.Equal(0, Count("select count(*) from KilledPawns where GME_ID=" & ID))
             End Sub)
     End Sub
 
