@@ -260,7 +260,7 @@ namespace AncientBoardGames
 					btnRegister.Size = new Size(64,24);
 					btnRegister.Text="Register";
 					txtCode.Font = new Font("Tahoma", 8.25f, FontStyle.Bold);
-					txtCode.Location = new Point(56,keyDown);
+					txtCode.Location = new Point(56,40);
 					txtCode.Size = new Size(136, 21);
 					txtCode.Text = "Type code here";
 					lblMessage.Location = new Point(8,14);
@@ -551,11 +551,11 @@ namespace AncientBoardGames
 				Graphics g = this.CreateGraphics();
 				if(Edition == 1)
 				{
-					g.DrawImage(new Bitmap(asm.GetManifestResourceStream(asm.GetName().Name + "." + "welcome.jpg")), new Rectangle(keyDown, keyDown, 160, 160), 0, 0, 160, 160, GraphicsUnit.Pixel, imageAttributes);
+					g.DrawImage(new Bitmap(asm.GetManifestResourceStream(asm.GetName().Name + "." + "welcome.jpg")), new Rectangle(40, 40, 160, 160), 0, 0, 160, 160, GraphicsUnit.Pixel, imageAttributes);
 				}
 				if(Edition == 2)
 				{
-					g.DrawImage(new Bitmap(asm.GetManifestResourceStream(asm.GetName().Name + "." + "welcome.jpg")), new Rectangle(keyDown, 80, 160, 160), 0, 0, 160, 160, GraphicsUnit.Pixel, imageAttributes);
+					g.DrawImage(new Bitmap(asm.GetManifestResourceStream(asm.GetName().Name + "." + "welcome.jpg")), new Rectangle(40, 80, 160, 160), 0, 0, 160, 160, GraphicsUnit.Pixel, imageAttributes);
 				}
 				g.Dispose();
 
@@ -622,7 +622,7 @@ namespace AncientBoardGames
 					imageattributes.SetColorKey(messages[MessageId].GetPixel(0,0), messages[MessageId].GetPixel(0,0));
 					if(Edition == 1)
 					{
-						g.DrawImage(messages[MessageId], new Rectangle(keyDown, 97, 130, 68), 0, 0, 130, 68, GraphicsUnit.Pixel, imageattributes);
+						g.DrawImage(messages[MessageId], new Rectangle(40, 97, 130, 68), 0, 0, 130, 68, GraphicsUnit.Pixel, imageattributes);
 					}
 					if(Edition == 2)
 					{
