@@ -181,7 +181,7 @@ namespace AncientBoardGames
 			asm = Assembly.GetExecutingAssembly();
 			// Edition comes from the first character after the last '.' in the assembly name. With
 			// no '.', LastIndexOf gives -1 and the name's own first character is used.
-			if(asm.GetName().Name.ToString().Substring(asm.GetName().Name.ToString().LastIndexOf(".")+1,1) == "2")
+			if(asm.GetName().Name.Substring(asm.GetName().Name.LastIndexOf(".")+1,1) == "2")
 			{
 				Edition = 2;
 				inifile = "alquerque2.ini";
@@ -201,7 +201,7 @@ namespace AncientBoardGames
 			// must be named Alquerque.exe for the cut to land correctly.
 			string nameexe = asm.GetName().CodeBase.Substring(8, asm.GetName().CodeBase.Length - 8 - "Alquerque.exe".Length);
 
-			INIPath = nameexe.ToString();
+			INIPath = nameexe;
 			if(INIPath.IndexOf("file:") != -1)
 			{
 				INIPath = INIPath.Replace("/","\\");
@@ -1109,11 +1109,11 @@ namespace AncientBoardGames
 		{
 			ArrayList d = new ArrayList();
 			String line = "";
-			if(File.Exists(INIPath.ToString() + inifile))
+			if(File.Exists(INIPath + inifile))
 			{
 				try
 				{
-					StreamReader SR = File.OpenText(INIPath.ToString() + inifile);
+					StreamReader SR = File.OpenText(INIPath + inifile);
 					while((line = SR.ReadLine()) != null)
 					{
 						d.Add(line);
@@ -1159,9 +1159,9 @@ namespace AncientBoardGames
 			try
 			{
 				StreamWriter SW;
-				SW = File.CreateText(INIPath.ToString() + inifile);
-				SW.WriteLine(Tutankhamun.ToString() + " : Tutankhamun, could be C(CPU) or H(Human)");
-				SW.WriteLine(Amenhotep.ToString() + " : Amenhotep, could be C(CPU) or H(Human)");
+				SW = File.CreateText(INIPath + inifile);
+				SW.WriteLine(Tutankhamun + " : Tutankhamun, could be C(CPU) or H(Human)");
+				SW.WriteLine(Amenhotep + " : Amenhotep, could be C(CPU) or H(Human)");
 				SW.WriteLine(TutankhamunLevel.ToString() + " : Tutankhamun level, could be 0,1,2");
 				SW.WriteLine(AmenhotepLevel.ToString() + " : Amenhotep level, could be 0,1,2");
 				SW.WriteLine(Rows.ToString() + " : board size, could be 5,7,9");
@@ -1627,12 +1627,12 @@ namespace AncientBoardGames
 						//Erase moving
 						RefreshIt(new Rectangle(leftborder+moveCol*gridWidth, menuHeight+topborder+moveRow*gridHeight, pieceWidth, pieceHeight));
 						if(BattleField[row,col] == "")
-			           		if(Moving != (row).ToString() + (col).ToString())
+			           		if(Moving != row.ToString() + col.ToString())
 							{
 								int markrow = Convert.ToInt32(Marked.Substring(0,1));
 								int markcol = Convert.ToInt32(Marked.Substring(1,1));
 								Graphics g = this.CreateGraphics();
-			           			PutPieceOn(g, BattleField[markrow, markcol].ToString() + "M", markcol*gridWidth+leftborder, markrow*gridHeight+menuHeight+topborder);
+			           			PutPieceOn(g, BattleField[markrow, markcol] + "M", markcol*gridWidth+leftborder, markrow*gridHeight+menuHeight+topborder);
 								g.Dispose();
 							}
 					}
@@ -1653,7 +1653,7 @@ namespace AncientBoardGames
 		           	}
 		           	PutMarker(row, col);
 					pieceon = true;
-		           	Moving = (row).ToString() + (col).ToString();
+		           	Moving = row.ToString() + col.ToString();
 				}
 				else if(BattleField[row,col] == "")
 				{
@@ -1676,7 +1676,7 @@ namespace AncientBoardGames
 
 							pieceon = false;
 							PieceTimer.Enabled = true;
-							Moving = (row).ToString() + (col).ToString();
+							Moving = row.ToString() + col.ToString();
 						}
 		           	}
 				}
@@ -1787,7 +1787,7 @@ namespace AncientBoardGames
 					}
 					PutPieceOn(g, pieceshow, col*gridWidth+leftborder, row*gridHeight+menuHeight+topborder);
 					g.Dispose();
-					Moving = (row).ToString() + (col).ToString();
+					Moving = row.ToString() + col.ToString();
 				}
 			}
 		}
