@@ -115,7 +115,7 @@ namespace AncientBoardGames
 		private Bitmap players;
 		private Bitmap[] tips;
 		private Bitmap[] messages;
-		private Bitmap setupempty;
+		private Bitmap setupOff;
 		private Bitmap setupEmpty;
 		private Bitmap whiteone;
 		private Bitmap goldone;
@@ -322,10 +322,10 @@ namespace AncientBoardGames
 		private string Amenhotep = "C";
 		private int TutankhamunLevel = 1;
 		private int AmenhotepLevel = 1;
-		private string SetupTiberius = "H";
-		private string SetupAugustus = "C";
-		private int SetupTiberiusLevel = 1;
-		private int SetupAugustusLevel = 1;
+		private string SetupTutankhamun = "H";
+		private string SetupAmenhotep = "C";
+		private int SetupTutankhamunLevel = 1;
+		private int SetupAmenhotepLevel = 1;
 		private int SetupRows = 7;
 		/// <summary>
 		/// Side to move, "T" or "A".
@@ -597,7 +597,7 @@ namespace AncientBoardGames
 						Thread.Sleep(200);
 					}
 				}
-			ResreshScreen();
+			RefreshScreen();
 			if(MessageId != -1)
 			{
 				ShowMessage();
@@ -648,10 +648,10 @@ namespace AncientBoardGames
 		{
 			if(MessageId == -1) 
 				return;
-			Thread ShowMessage = new Thread(new ThreadStart(this.MessageThread));
+			Thread messageThread = new Thread(new ThreadStart(this.MessageThread));
 			// A message still waiting when the program ends does not keep it running.
-			ShowMessage.IsBackground = true;
-			ShowMessage.Start();
+			messageThread.IsBackground = true;
+			messageThread.Start();
 		}
 
 		/// <summary>
@@ -659,7 +659,7 @@ namespace AncientBoardGames
 		/// arrow are then drawn straight onto the screen, so copying a cell back from boardOff
 		/// erases them; the keypad code relies on this to move them.
 		/// </summary>
-		private void ResreshScreen()
+		private void RefreshScreen()
 		{
 			if(activepage == "battle")
 			{
@@ -710,33 +710,33 @@ namespace AncientBoardGames
 		}
 
 		/// <summary>
-		/// Builds the setup screen in setupempty from the clean copy setupEmpty, drawing whiteone
+		/// Builds the setup screen in setupOff from the clean copy setupEmpty, drawing whiteone
 		/// over each chosen option and goldone over the others. Box indices: 0/1 computer/human for
 		/// T, 2–4 T level 0–2, 5/6 and 7–9 the same for A, 10 apply and restart, 11 return without
 		/// applying, 12–14 board size 5/7/9.
 		/// </summary>
 		private void ReDrawSetup()
 		{
-			Graphics g = Graphics.FromImage(setupempty);
+			Graphics g = Graphics.FromImage(setupOff);
 			g.DrawImage(setupEmpty, 0, 0);
 
-			if(SetupTiberius == "C")
+			if(SetupTutankhamun == "C")
 			{
 				DrawIt(g, whiteone, 0);
 				DrawIt(g, goldone, 1);
-				if(SetupTiberiusLevel == 0)
+				if(SetupTutankhamunLevel == 0)
 				{
 					DrawIt(g, whiteone, 2);
 					DrawIt(g, goldone, 3);
 					DrawIt(g, goldone, 4);
 				}
-				if(SetupTiberiusLevel == 1)
+				if(SetupTutankhamunLevel == 1)
 				{
 					DrawIt(g, goldone, 2);
 					DrawIt(g, whiteone, 3);
 					DrawIt(g, goldone, 4);
 				}
-				if(SetupTiberiusLevel == 2)
+				if(SetupTutankhamunLevel == 2)
 				{
 					DrawIt(g, goldone, 2);
 					DrawIt(g, goldone, 3);
@@ -748,23 +748,23 @@ namespace AncientBoardGames
 				DrawIt(g, whiteone, 1);
 				DrawIt(g, goldone, 0);
 			}
-			if(SetupAugustus == "C")
+			if(SetupAmenhotep == "C")
 			{
 				DrawIt(g, whiteone, 5);
 				DrawIt(g, goldone, 6);
-				if(SetupAugustusLevel == 0)
+				if(SetupAmenhotepLevel == 0)
 				{
 					DrawIt(g, whiteone, 7);
 					DrawIt(g, goldone, 8);
 					DrawIt(g, goldone, 9);
 				}
-				if(SetupAugustusLevel == 1)
+				if(SetupAmenhotepLevel == 1)
 				{
 					DrawIt(g, whiteone, 8);
 					DrawIt(g, goldone, 7);
 					DrawIt(g, goldone, 9);
 				}
-				if(SetupAugustusLevel == 2)
+				if(SetupAmenhotepLevel == 2)
 				{
 					DrawIt(g, whiteone, 9);
 					DrawIt(g, goldone, 7);
@@ -796,7 +796,7 @@ namespace AncientBoardGames
 			}
 
 			Graphics s = this.CreateGraphics();
-			s.DrawImage(setupempty, 0, 0, gamebox, GraphicsUnit.Pixel);
+			s.DrawImage(setupOff, 0, 0, gamebox, GraphicsUnit.Pixel);
 			s.Dispose();
 			g.Dispose();
 
@@ -816,7 +816,7 @@ namespace AncientBoardGames
 
 		private void RefreshSetup(Rectangle rcDirty)
 		{
-			ScreenOn.DrawImage(setupempty, rcDirty.X, rcDirty.Y, rcDirty, GraphicsUnit.Pixel);
+			ScreenOn.DrawImage(setupOff, rcDirty.X, rcDirty.Y, rcDirty, GraphicsUnit.Pixel);
 		}
 		#endregion
 
@@ -1294,7 +1294,7 @@ namespace AncientBoardGames
 					{
 						if(i != 0 || j != 0)
 						{
-							if(MoveAllowed2(Row, Col, i, j))
+							if(JumpAllowed(Row, Col, i, j))
 								if(BattleField[Row+i, Col+j] == other)
 									if(BattleField[Row+i*2, Col+j*2] == "")
 										return true;
@@ -1355,7 +1355,7 @@ namespace AncientBoardGames
 					colstep = -1;
 
 				if (System.Math.Abs(Col-col) > 1 || System.Math.Abs(Row-row) > 1)
-					if(MoveAllowed2(row, col, rowstep, colstep))
+					if(JumpAllowed(row, col, rowstep, colstep))
 						if(BattleField[row+rowstep, col+colstep] == other)
 							if(BattleField[row+rowstep*2, col+colstep*2] == "")
 								return true;
@@ -1389,76 +1389,76 @@ namespace AncientBoardGames
 			switch (i)
 			{
 				case 0: 
-					if(SetupTiberius != "C")
+					if(SetupTutankhamun != "C")
 					{
-						SetupTiberius = "C";
-						SetupTiberiusLevel = 0;
+						SetupTutankhamun = "C";
+						SetupTutankhamunLevel = 0;
 						ReDrawSetup();
 					}
 				   	break;
 				case 1: 
-					if(SetupTiberius != "H")
+					if(SetupTutankhamun != "H")
 					{
-						SetupTiberius = "H";
-						SetupTiberiusLevel = 0;
+						SetupTutankhamun = "H";
+						SetupTutankhamunLevel = 0;
 						ReDrawSetup();
 					}
 					break;
 				case 2: 
-					if(SetupTiberius == "C" && SetupTiberiusLevel != 0)
+					if(SetupTutankhamun == "C" && SetupTutankhamunLevel != 0)
 					{
-						SetupTiberiusLevel = 0;
+						SetupTutankhamunLevel = 0;
 						ReDrawSetup();
 					}
 					break;
 				case 3: 
-					if(SetupTiberius == "C" && SetupTiberiusLevel != 1)
+					if(SetupTutankhamun == "C" && SetupTutankhamunLevel != 1)
 					{
-						SetupTiberiusLevel = 1;
+						SetupTutankhamunLevel = 1;
 						ReDrawSetup();
 					}
 					break;
 				case 4: 
-					if(SetupTiberius == "C" && SetupTiberiusLevel != 2)
+					if(SetupTutankhamun == "C" && SetupTutankhamunLevel != 2)
 					{
-						SetupTiberiusLevel = 2;
+						SetupTutankhamunLevel = 2;
 						ReDrawSetup();
 					}
 					break;
 				case 5: 
-					if(SetupAugustus != "C")
+					if(SetupAmenhotep != "C")
 					{	
-						SetupAugustus = "C";
-						SetupAugustusLevel = 0;
+						SetupAmenhotep = "C";
+						SetupAmenhotepLevel = 0;
 						ReDrawSetup();
 					}
 					break;
 				case 6: 
-					if(SetupAugustus != "H")
+					if(SetupAmenhotep != "H")
 					{
-						SetupAugustus = "H";
-						SetupAugustusLevel = 0;
+						SetupAmenhotep = "H";
+						SetupAmenhotepLevel = 0;
 						ReDrawSetup();
 					}
 					break;
 				case 7: 
-					if(SetupAugustus == "C" && SetupAugustusLevel != 0)
+					if(SetupAmenhotep == "C" && SetupAmenhotepLevel != 0)
 					{						
-						SetupAugustusLevel = 0;
+						SetupAmenhotepLevel = 0;
 						ReDrawSetup();
 					}
 					break;
 				case 8: 
-					if(SetupAugustus == "C" && SetupAugustusLevel != 1)
+					if(SetupAmenhotep == "C" && SetupAmenhotepLevel != 1)
 					{
-						SetupAugustusLevel = 1;
+						SetupAmenhotepLevel = 1;
 						ReDrawSetup();
 					}
 					break;
 				case 9: 
-					if(SetupAugustus == "C" && SetupAugustusLevel != 2)
+					if(SetupAmenhotep == "C" && SetupAmenhotepLevel != 2)
 					{
-						SetupAugustusLevel = 2;
+						SetupAmenhotepLevel = 2;
 						ReDrawSetup();
 					}
 					break;
@@ -1474,15 +1474,15 @@ namespace AncientBoardGames
 					Thread.Sleep(200);
 					s.Dispose();
 
-					Tutankhamun = SetupTiberius;
-					Amenhotep = SetupAugustus;
-					TutankhamunLevel = SetupTiberiusLevel;
-					AmenhotepLevel = SetupAugustusLevel;
+					Tutankhamun = SetupTutankhamun;
+					Amenhotep = SetupAmenhotep;
+					TutankhamunLevel = SetupTutankhamunLevel;
+					AmenhotepLevel = SetupAmenhotepLevel;
 					Rows = SetupRows;
 
 					whiteone.Dispose();
 					goldone.Dispose();
-					setupempty.Dispose();
+					setupOff.Dispose();
 					setupEmpty.Dispose();
 
 					if(KeysActive != "")
@@ -1501,7 +1501,7 @@ namespace AncientBoardGames
 
 					whiteone.Dispose();
 				   goldone.Dispose();
-				   setupempty.Dispose();
+				   setupOff.Dispose();
 				   setupEmpty.Dispose();
 
 				   // Restart the timers only if they were running when setup opened.
@@ -1828,16 +1828,16 @@ namespace AncientBoardGames
 				if(ToolTipsId == 0)
 				{
 					activepage = "setup";
-					SetupTiberius = Tutankhamun;
-					SetupAugustus = Amenhotep;
-					SetupTiberiusLevel = TutankhamunLevel;
-					SetupAugustusLevel = AmenhotepLevel;
+					SetupTutankhamun = Tutankhamun;
+					SetupAmenhotep = Amenhotep;
+					SetupTutankhamunLevel = TutankhamunLevel;
+					SetupAmenhotepLevel = AmenhotepLevel;
 					SetupRows = Rows;
 
 					//load setup pictures
 					try
 					{
-						setupempty = new Bitmap(asm.GetManifestResourceStream(asm.GetName().Name + "." + "alq_setup.jpg"));
+						setupOff = new Bitmap(asm.GetManifestResourceStream(asm.GetName().Name + "." + "alq_setup.jpg"));
 						setupEmpty = new Bitmap(asm.GetManifestResourceStream(asm.GetName().Name + "." + "alq_setup.jpg"));
 						whiteone = new Bitmap(asm.GetManifestResourceStream(asm.GetName().Name + "." + "alq_setup_white.jpg"));
 						goldone = new Bitmap(asm.GetManifestResourceStream(asm.GetName().Name + "." + "alq_setup_gold.jpg"));
@@ -1943,8 +1943,8 @@ namespace AncientBoardGames
 				{
 					BestMoveLine = "";
 					ThreadRunning = true;
-					Thread BestMolThread = new Thread(new ThreadStart(this.GetBestMove));
-					BestMolThread.Start();
+					Thread BestMoveThread = new Thread(new ThreadStart(this.GetBestMove));
+					BestMoveThread.Start();
 					MoveTime = DateTime.Now;
 					return;
 				}
@@ -2234,7 +2234,7 @@ namespace AncientBoardGames
 						{
 							for(int  rowstep=-1 ; rowstep < 2 ; rowstep++)
 								for(int  colstep=-1 ; colstep < 2 ; colstep++)
-									if(MoveAllowed2(row,col,rowstep,colstep))
+									if(JumpAllowed(row,col,rowstep,colstep))
 									{
 										if(BattleField[row+rowstep,col+colstep] == rival)
 											if(BattleField[row+rowstep*2,col+colstep*2] == "")
@@ -2413,7 +2413,7 @@ namespace AncientBoardGames
 										if(DoPause)
 											return;
 
-										if(MoveAllowed2(row,col,rowstep,colstep))
+										if(JumpAllowed(row,col,rowstep,colstep))
 											if(field[row+rowstep,col+colstep] == rival)
 												if(field[row+rowstep*2,col+colstep*2] == "")
 												{
@@ -2668,7 +2668,7 @@ namespace AncientBoardGames
 											if(DoPause)
 												return -33;
 
-											if(MoveAllowed2(row,col,rowstep,colstep))
+											if(JumpAllowed(row,col,rowstep,colstep))
 												if(field[row+rowstep,col+colstep] == other)
 													if(field[row+rowstep*2,col+colstep*2] == "")
 														{
@@ -2780,7 +2780,7 @@ namespace AncientBoardGames
 											if(DoPause)
 												return -33;
 
-											if(MoveAllowed2(row,col,rowstep,colstep))
+											if(JumpAllowed(row,col,rowstep,colstep))
 												if(field[row+rowstep,col+colstep] == other)
 													if(field[row+rowstep*2,col+colstep*2] == "")
 													{
@@ -2956,7 +2956,7 @@ namespace AncientBoardGames
 	       	for(int  rowstep=-1 ; rowstep < 2 ; rowstep++)
 				for(int  colstep=-1 ; colstep < 2 ; colstep++)
 				{
-					if(MoveAllowed2(row,col,rowstep,colstep))
+					if(JumpAllowed(row,col,rowstep,colstep))
 						if(field[row+rowstep,col+colstep] == other)
 			               	if(field[row+rowstep*2,col+colstep*2] == "")
 								return 1;
@@ -2974,7 +2974,7 @@ namespace AncientBoardGames
            	for(int  rowstep=-1 ; rowstep < 2 ; rowstep++)
 				for(int  colstep=-1 ; colstep < 2 ; colstep++)
 				{
-					if(MoveAllowed2(row,col,rowstep,colstep))
+					if(JumpAllowed(row,col,rowstep,colstep))
 						if(field[row+rowstep,col+colstep] == other)
                				if(field[row+rowstep*2,col+colstep*2] == "")
 								return true;
@@ -3048,7 +3048,7 @@ namespace AncientBoardGames
 		/// The same line rule for a jump, with the landing square two points away required to be on
 		/// the board. Parity is taken from the start point; the jumped point lies on the same line.
 		/// </summary>
-		private bool MoveAllowed2(int row, int col, int rowstep, int colstep)
+		private bool JumpAllowed(int row, int col, int rowstep, int colstep)
 		{
 			if(row+rowstep*2 < 0 || row+rowstep*2 > Rows-1)
 				return false;
@@ -3191,21 +3191,21 @@ namespace AncientBoardGames
 						}
 						BrightIt(0);
 						activepage = "setup";
-						SetupTiberius = Tutankhamun;
-						SetupAugustus = Amenhotep;
-						SetupTiberiusLevel = TutankhamunLevel;
-						SetupAugustusLevel = AmenhotepLevel;
+						SetupTutankhamun = Tutankhamun;
+						SetupAmenhotep = Amenhotep;
+						SetupTutankhamunLevel = TutankhamunLevel;
+						SetupAmenhotepLevel = AmenhotepLevel;
 						SetupRows = Rows;
 						KeysActive = "S";
 
-						if(SetupTiberius == "C")
+						if(SetupTutankhamun == "C")
 							setupkeyid = 1;
-						else if(SetupTiberius == "H")
+						else if(SetupTutankhamun == "H")
 							setupkeyid = 0;
 						//load setup pictures
 						try
 						{
-							setupempty = new Bitmap(asm.GetManifestResourceStream(asm.GetName().Name + "." + "alq_setup.jpg"));
+							setupOff = new Bitmap(asm.GetManifestResourceStream(asm.GetName().Name + "." + "alq_setup.jpg"));
 							setupEmpty = new Bitmap(asm.GetManifestResourceStream(asm.GetName().Name + "." + "alq_setup.jpg"));
 							whiteone = new Bitmap(asm.GetManifestResourceStream(asm.GetName().Name + "." + "alq_setup_white.jpg"));
 							goldone = new Bitmap(asm.GetManifestResourceStream(asm.GetName().Name + "." + "alq_setup_gold.jpg"));
@@ -3278,9 +3278,9 @@ namespace AncientBoardGames
 		{
 			if(KeysActive == "")
 			{
-				if(SetupTiberius == "C")
+				if(SetupTutankhamun == "C")
 					setupkeyid = 1;
-				else if(SetupTiberius == "H")
+				else if(SetupTutankhamun == "H")
 					setupkeyid = 0;
 
 				arrowX = 0;
@@ -3354,9 +3354,9 @@ namespace AncientBoardGames
 							case 12: 
 							case 13: 
 							case 14: 
-								if(SetupTiberius == "C")
+								if(SetupTutankhamun == "C")
 								{
-									if(SetupTiberiusLevel == 2)
+									if(SetupTutankhamunLevel == 2)
 										setupkeyid = 3;
 									else
 										setupkeyid = 4;
@@ -3365,15 +3365,15 @@ namespace AncientBoardGames
 									setupkeyid = 0;
 								break;
 							case 4: 
-								if(SetupTiberiusLevel == 1)
+								if(SetupTutankhamunLevel == 1)
 									setupkeyid = 2;
 								else
 									setupkeyid = 3;
 								break;
 							case 3: 
-								if(SetupTiberiusLevel == 0)
+								if(SetupTutankhamunLevel == 0)
 								{
-									if(SetupTiberius == "C")
+									if(SetupTutankhamun == "C")
 										setupkeyid = 1;
 									else
 										setupkeyid = 0;
@@ -3382,9 +3382,9 @@ namespace AncientBoardGames
 									setupkeyid = 2;
 								break;
 							case 2: 
-								if(SetupTiberius == "C")
+								if(SetupTutankhamun == "C")
 									setupkeyid = 1;
-								else if(SetupTiberius == "H")
+								else if(SetupTutankhamun == "H")
 									setupkeyid = 0;
 								break;
 							case 0: 
@@ -3394,15 +3394,15 @@ namespace AncientBoardGames
 								setupkeyid = 10;
 								break;
 							case 9: 
-								if(SetupAugustusLevel == 1)
+								if(SetupAmenhotepLevel == 1)
 									setupkeyid = 7;
 								else
 									setupkeyid = 8;
 								break;
 							case 8: 
-								if(SetupAugustusLevel == 0)
+								if(SetupAmenhotepLevel == 0)
 								{
-									if(SetupAugustus == "C")
+									if(SetupAmenhotep == "C")
 										setupkeyid = 6;
 									else
 										setupkeyid = 5;
@@ -3411,7 +3411,7 @@ namespace AncientBoardGames
 									setupkeyid = 7;
 								break;
 							case 7: 
-								if(SetupAugustus == "C")
+								if(SetupAmenhotep == "C")
 									setupkeyid = 6;
 								else
 									setupkeyid = 5;
@@ -3428,7 +3428,7 @@ namespace AncientBoardGames
 								break;
 							case 10: 
 							case 11: 
-								if(SetupTiberius == "C")
+								if(SetupTutankhamun == "C")
 									setupkeyid = 1;
 								else
 									setupkeyid = 0;
@@ -3440,19 +3440,19 @@ namespace AncientBoardGames
 									setupkeyid = 13;
 								break;
 							case 1: 
-								if(SetupTiberiusLevel == 0)
+								if(SetupTutankhamunLevel == 0)
 									setupkeyid = 3;
 								else
 									setupkeyid = 2;
 								break;
 							case 2: 
-								if(SetupTiberiusLevel == 1)
+								if(SetupTutankhamunLevel == 1)
 									setupkeyid = 4;
 								else
 									setupkeyid = 3;
 								break;
 							case 3: 
-								if(SetupTiberiusLevel == 0)
+								if(SetupTutankhamunLevel == 0)
 									setupkeyid = 4;
 								else
 								{
@@ -3467,19 +3467,19 @@ namespace AncientBoardGames
 									setupkeyid = 13;
 								break;
 							case 6: 
-								if(SetupAugustusLevel == 0)
+								if(SetupAmenhotepLevel == 0)
 									setupkeyid = 8;
 								else
 									setupkeyid = 7;
 								break;
 							case 7: 
-								if(SetupAugustusLevel == 1)
+								if(SetupAmenhotepLevel == 1)
 									setupkeyid = 9;
 								else
 									setupkeyid = 8;
 								break;
 							case 8: 
-								if(SetupAugustusLevel == 0)
+								if(SetupAmenhotepLevel == 0)
 									setupkeyid = 9;
 								else
 								{
@@ -3523,7 +3523,7 @@ namespace AncientBoardGames
 								break;
 							case 1: 
 							case 0: 
-								if(SetupAugustus == "C")
+								if(SetupAmenhotep == "C")
 									setupkeyid = 6;
 								else
 									setupkeyid = 5;
@@ -3531,9 +3531,9 @@ namespace AncientBoardGames
 							case 2: 
 							case 3: 
 							case 4: 
-								if(SetupAugustus == "C")
+								if(SetupAmenhotep == "C")
 								{
-									if(SetupAugustusLevel == 0)
+									if(SetupAmenhotepLevel == 0)
 										setupkeyid = 8;
 									else
 										setupkeyid = 7;
@@ -3543,7 +3543,7 @@ namespace AncientBoardGames
 								break;
 							case 5: 
 							case 6: 
-								if(SetupTiberius == "C")
+								if(SetupTutankhamun == "C")
 									setupkeyid = 1;
 								else
 									setupkeyid = 0;
@@ -3551,9 +3551,9 @@ namespace AncientBoardGames
 							case 7: 
 							case 8: 
 							case 9: 
-								if(SetupTiberius == "C")
+								if(SetupTutankhamun == "C")
 								{
-									if(SetupTiberiusLevel == 0)
+									if(SetupTutankhamunLevel == 0)
 										setupkeyid = 3;
 									else
 										setupkeyid = 2;
@@ -3589,7 +3589,7 @@ namespace AncientBoardGames
 								break;
 							case 1: 
 							case 0: 
-								if(SetupAugustus == "C")
+								if(SetupAmenhotep == "C")
 									setupkeyid = 6;
 								else
 									setupkeyid = 5;
@@ -3597,9 +3597,9 @@ namespace AncientBoardGames
 							case 2: 
 							case 3: 
 							case 4: 
-								if(SetupAugustus == "C")
+								if(SetupAmenhotep == "C")
 								{
-									if(SetupAugustusLevel == 0)
+									if(SetupAmenhotepLevel == 0)
 										setupkeyid = 8;
 									else
 										setupkeyid = 7;
@@ -3609,7 +3609,7 @@ namespace AncientBoardGames
 								break;
 							case 5: 
 							case 6: 
-								if(SetupTiberius == "C")
+								if(SetupTutankhamun == "C")
 									setupkeyid = 1;
 								else
 									setupkeyid = 0;
@@ -3617,9 +3617,9 @@ namespace AncientBoardGames
 							case 7: 
 							case 8: 
 							case 9: 
-								if(SetupTiberius == "C")
+								if(SetupTutankhamun == "C")
 								{
-									if(SetupTiberiusLevel == 0)
+									if(SetupTutankhamunLevel == 0)
 										setupkeyid = 3;
 									else
 										setupkeyid = 2;
