@@ -14,7 +14,7 @@ Public Class RemoveSaveGames
     Private Sub FillList()
         lv.Items.Clear()
         btn_remove.Enabled = False
-        If CInt(Connect.State) = ConnectionState.Closed Then Connect.Open()
+        If Connect.State = ConnectionState.Closed Then Connect.Open()
         Dim cmd As SQLiteCommand = Connect.CreateCommand
         cmd.CommandText = "select cast(ID as text), cast(TIMESTAMP as text), DESCRIPTION from SaveGames order by id DESC"
         Dim dr As SQLiteDataReader = cmd.ExecuteReader()

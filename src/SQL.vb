@@ -16,7 +16,7 @@ Module SQL
         Try
             'clear listview
             Restoregame.lv.Items.Clear()
-            If CInt(Connect.State) = ConnectionState.Closed Then Connect.Open()
+            If Connect.State = ConnectionState.Closed Then Connect.Open()
             Dim cmd As SQLiteCommand = Connect.CreateCommand
             cmd.CommandText = sqlstr
             Dim dr As SQLiteDataReader
@@ -71,7 +71,7 @@ Module SQL
             ' Closing and reopening means this delete always runs on a freshly opened connection,
             ' whatever state earlier calls left it in.
             If Connect.State = ConnectionState.Open Then Connect.Close()
-            If CInt(Connect.State) = ConnectionState.Closed Then Connect.Open()
+            If Connect.State = ConnectionState.Closed Then Connect.Open()
 
             Dim cmd As SQLiteCommand = Connect.CreateCommand
             cmd.CommandText = SQLCmd
@@ -95,7 +95,7 @@ Module SQL
         Try
             ' The SQL text is run exactly as given. Callers must build it themselves, and any
             ' quoting is their job.
-            If CInt(Connect.State) = ConnectionState.Closed Then Connect.Open()
+            If Connect.State = ConnectionState.Closed Then Connect.Open()
 
             Dim cmd As SQLiteCommand = Connect.CreateCommand
             cmd.CommandText = SQLCmd
@@ -120,7 +120,7 @@ Module SQL
 
         Dim Succes As Boolean = False
         Try
-            If CInt(Connect.State) = ConnectionState.Closed Then Connect.Open()
+            If Connect.State = ConnectionState.Closed Then Connect.Open()
             Dim temp As Integer
             Dim cmd As SQLiteCommand = Connect.CreateCommand
             cmd.CommandText = MySQL
@@ -159,7 +159,7 @@ Module SQL
     Public Function Get_SaveGames(MySQL As String, ByRef Succes As Boolean) As SavegamesRecord
 
         Try
-            If CInt(Connect.State) = ConnectionState.Closed Then Connect.Open()
+            If Connect.State = ConnectionState.Closed Then Connect.Open()
             Dim cmd As SQLiteCommand = Connect.CreateCommand
             cmd.CommandText = MySQL
             Dim dr As SQLiteDataReader = cmd.ExecuteReader
@@ -202,7 +202,7 @@ Module SQL
         ' failed.
         Dim CommandText As String = ""   'used at debug dump
         Try
-            If CInt(Connect.State) = ConnectionState.Closed Then Connect.Open()
+            If Connect.State = ConnectionState.Closed Then Connect.Open()
             Dim cmd As SQLiteCommand = Connect.CreateCommand
 
             Dim SQLStatement As String
@@ -265,7 +265,7 @@ Module SQL
             ' Remove saved game 
             '
             If Connect.State = ConnectionState.Open Then Connect.Close()
-            If CInt(Connect.State) = ConnectionState.Closed Then Connect.Open()
+            If Connect.State = ConnectionState.Closed Then Connect.Open()
             Dim cmd As SQLiteCommand = Connect.CreateCommand
             ' Only the SaveGames row is deleted here. Player, Pawns, MoveHistory and KilledPawns
             ' rows with this GME_ID are not touched by this routine.
@@ -285,7 +285,7 @@ Module SQL
         Dim Destination As String = ""
 
         Try
-            If CInt(Connect.State) = ConnectionState.Closed Then Connect.Open()
+            If Connect.State = ConnectionState.Closed Then Connect.Open()
             Dim cmd As SQLiteCommand = Connect.CreateCommand
 
             Dim CommandText As String
@@ -354,7 +354,7 @@ Module SQL
 
         Try
 
-            If CInt(Connect.State) = ConnectionState.Closed Then Connect.Open()
+            If Connect.State = ConnectionState.Closed Then Connect.Open()
 
             Dim cmd1 As SQLiteCommand = Connect.CreateCommand
             cmd1.CommandText = CStr(MySQL)
@@ -430,7 +430,7 @@ Module SQL
         Dim Killingfield As String = ""
 
         Try
-            If CInt(Connect.State) = ConnectionState.Closed Then Connect.Open()
+            If Connect.State = ConnectionState.Closed Then Connect.Open()
             Dim cmd As SQLiteCommand = Connect.CreateCommand
             cmd.CommandText = CStr(MySQL)
 
@@ -489,7 +489,7 @@ Module SQL
     Public Function Get_Pawns(MySQL As Object) As Boolean
         Dim Succes As Boolean = False
         Try
-            If CInt(Connect.State) = ConnectionState.Closed Then Connect.Open()
+            If Connect.State = ConnectionState.Closed Then Connect.Open()
             Dim Inx As Integer
             Dim cmd As SQLiteCommand = Connect.CreateCommand
             cmd.CommandText = CStr(MySQL)
@@ -532,7 +532,7 @@ Module SQL
 
         Dim WritePawnsSucces As Boolean = False
         Try
-            If CInt(Connect.State) = ConnectionState.Closed Then Connect.Open()
+            If Connect.State = ConnectionState.Closed Then Connect.Open()
             Dim CanMoveBool As Boolean
             Dim cmd As SQLiteCommand = Connect.CreateCommand
 
@@ -592,7 +592,7 @@ Module SQL
         Dim NextVal As Integer = -1
         Try
 
-            If CInt(Connect.State) = ConnectionState.Closed Then Connect.Open()
+            If Connect.State = ConnectionState.Closed Then Connect.Open()
 
             Dim cmd As SQLiteCommand = Connect.CreateCommand
             cmd.CommandText = "select max(NEXTVAL) from GME_SEQ1"
@@ -619,7 +619,7 @@ Module SQL
 
             ' The connection is left closed on exit, so the next routine that needs it reopens it.
             Connect.Close()
-            If CInt(Connect.State) = ConnectionState.Closed Then Connect.Open()
+            If Connect.State = ConnectionState.Closed Then Connect.Open()
 
             cmd.CommandText = "delete from GME_SEQ1 where NEXTVAL < " + CStr(NextVal) + ";"
             cmd.ExecuteNonQuery()
@@ -641,7 +641,7 @@ Module SQL
         ' order.
         Dim ShortDate As String = Now.ToString("yyyy-MM-dd HH:mm:ss")
         Try
-            If CInt(Connect.State) = ConnectionState.Closed Then Connect.Open()
+            If Connect.State = ConnectionState.Closed Then Connect.Open()
             Dim cmd As SQLiteCommand = Connect.CreateCommand
 
 
@@ -690,7 +690,7 @@ Module SQL
 
         Try
 
-            If CInt(Connect.State) = ConnectionState.Closed Then Connect.Open()
+            If Connect.State = ConnectionState.Closed Then Connect.Open()
             Dim cmd As SQLiteCommand = Connect.CreateCommand
 
             Dim inssql As String =
@@ -751,7 +751,7 @@ Module SQL
         Try
             'Establish a connection on the DB
 
-            If CInt(Connect.State) = ConnectionState.Closed Then Connect.Open()
+            If Connect.State = ConnectionState.Closed Then Connect.Open()
 
             Dim RetrieveCmd As SQLiteCommand = Connect.CreateCommand
             RetrieveCmd.CommandText = KillStepsRetrievalSQL
@@ -809,7 +809,7 @@ Module SQL
         Try
             ' Closing first means the query always starts on a freshly opened connection.
             Connect.Close()
-            If CInt(Connect.State) = ConnectionState.Closed Then Connect.Open()
+            If Connect.State = ConnectionState.Closed Then Connect.Open()
 
             Dim cmd As SQLiteCommand = Connect.CreateCommand
             cmd.CommandText = MySQL
