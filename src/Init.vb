@@ -153,7 +153,7 @@ Module Init
         MainFrm.pb_yield_button.Image = graphics.pb_yield_active.Image
         MainFrm.pb_draw_button.Image = graphics.pb_draw_active.Image
         MainFrm.pb_undo.Image = graphics.pb_rollback_inactive.Image
-        MainFrm.Label1.Visible = True
+        MainFrm.lbl_current_player.Visible = True
         MainFrm.pb_crown.Visible = False
         MainFrm.forgo_move.Enabled = False
         MainFrm.forgo_move.Image = graphics.forgo_move_disabled.Image

@@ -1048,8 +1048,9 @@ Public Class MainFrm
                     s = Init.PlayerSequence(1).myAlias & " has won."
                     pctCurrPlayer.Image = graphics.pb_yellow75.Image
 
-                    ' The crown at (657,382), 55 by 32, overlaps Label1 at (646,393). BringToFront
-                    ' keeps the crown drawn above that label whatever the z-order is by now.
+                    ' The crown at (657,382), 55 by 32, overlaps lbl_current_player at (646,393).
+                    ' BringToFront keeps the crown drawn above that label whatever the z-order
+                    ' is by now.
                     pb_crown.BringToFront()
                     pb_crown.Visible = True
                 Else
@@ -1113,9 +1114,8 @@ Public Class MainFrm
 
     End Sub
 
-    Private Sub ToolStripMenuItem4_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem4.Click
-        ' ToolStripMenuItem4 is the "Save Current Game ..." entry. Saving is refused in every
-        ' stage except "Running".
+    Private Sub SaveCurrentGameToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SaveCurrentGameToolStripMenuItem.Click
+        ' Saving is refused in every stage except "Running".
         If Init.GameStage <> "Running" Then
             MsgBox("One can only save running Games.", vbInformation, "Alquerque says:")
             Exit Sub
@@ -1128,10 +1128,9 @@ Public Class MainFrm
     End Sub
 
     ''' <summary>
-    ''' ToolStripMenuItem5 is the "Load Previous Game ..." entry. When the stage is not "Running",
-    ''' the restore dialog opens without asking.
+    ''' When the stage is not "Running", the restore dialog opens without asking.
     ''' </summary>
-    Private Sub ToolStripMenuItem5_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem5.Click
+    Private Sub LoadPreviousGameToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles LoadPreviousGameToolStripMenuItem.Click
         Dim msg As MsgBoxResult
         If Init.GameStage = "Running" Then
             ' This box offers only Yes and No, so Cancel is never returned; only Yes goes on to
@@ -1151,10 +1150,9 @@ Public Class MainFrm
     End Sub
 
     ''' <summary>
-    ''' ToolStripMenuItem6 is the "Remove Saved Game ..." entry. It opens in every game stage and
-    ''' does not touch CancelWasPressed.
+    ''' It opens in every game stage and does not touch CancelWasPressed.
     ''' </summary>
-    Private Sub ToolStripMenuItem6_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem6.Click
+    Private Sub RemoveSavedGameToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles RemoveSavedGameToolStripMenuItem.Click
         RemoveSaveGames.ShowDialog()
     End Sub
 
@@ -1224,11 +1222,11 @@ Public Class MainFrm
 
     End Sub
 
-    Private Sub ToolStripMenuItem3_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem3.Click
+    Private Sub AboutProfessorFinkelToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AboutProfessorFinkelToolStripMenuItem.Click
         Finkel.ShowDialog()
     End Sub
 
-    Private Sub ToolStripMenuItem2_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem2.Click
+    Private Sub GameRulesToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles GameRulesToolStripMenuItem.Click
         ' Rules.chm is looked up in the folder of the first command-line argument, the running
         ' executable. This is a different source from the My.Application.Info.DirectoryPath used
         ' for the PDF, so both files are expected next to the program.

@@ -800,12 +800,12 @@ Module MainMod
             Select Case PlayerSequence(CurrentPlayer).myColor
                 Case "Red"
                     MainFrm.pctCurrPlayer.Image = graphics.pb_red75.Image
-                    MainFrm.Label1.Visible = False
+                    MainFrm.lbl_current_player.Visible = False
                     MainFrm.pb_crown.BringToFront()
                     MainFrm.pb_crown.Visible = True
                 Case Else
                     MainFrm.pctCurrPlayer.Image = graphics.pb_yellow75.Image
-                    MainFrm.Label1.Visible = False
+                    MainFrm.lbl_current_player.Visible = False
                     MainFrm.pb_crown.BringToFront()
                     MainFrm.pb_crown.Visible = True
             End Select

@@ -241,7 +241,7 @@ Public Class DesktopTests
                                seen.Add(f.Text)
                                f.Close()
                            End Sub
-                Click(Frm(), "ToolStripMenuItem3_Click")
+                Click(Frm(), "AboutProfessorFinkelToolStripMenuItem_Click")
                 Assert.Equal({"About Alquerque", "About Professor Irving Finkel"}, seen)
             End Sub)
     End Sub

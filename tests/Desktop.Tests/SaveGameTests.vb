@@ -15,7 +15,7 @@ Public Class SaveGameTests
                        save.btn_save.PerformClick()
                        If save.Visible Then save.btn_cancel.PerformClick()
                    End Sub
-        Click(Frm(), "ToolStripMenuItem4_Click")
+        Click(Frm(), "SaveCurrentGameToolStripMenuItem_Click")
         Return Count("select max(ID) from SaveGames")
     End Function
 
@@ -23,7 +23,7 @@ Public Class SaveGameTests
     Public Sub SaveWritesEveryPartOfTheGameAndRefusesAnEmptyDescription()
         Run(Sub()
                 GameStage = "Idle"
-                Click(Frm(), "ToolStripMenuItem4_Click")
+                Click(Frm(), "SaveCurrentGameToolStripMenuItem_Click")
                 Assert.Equal("One can only save running Games.", Boxes(0))
                 Dim ID As Integer = SavedGame("two moves")
                 Assert.Equal("two moves", SQL.Get_String("select DESCRIPTION from SaveGames where ID=" & ID))
@@ -38,7 +38,7 @@ Public Class SaveGameTests
                 Drop("A03", "C03")
                 GameStage = "Idle"
                 OnDialog = Sub(f) CType(f, Restoregame).btn_restore.PerformClick()
-                Click(Frm(), "ToolStripMenuItem5_Click")
+                Click(Frm(), "LoadPreviousGameToolStripMenuItem_Click")
                 ID = SaveCurrentGame("loaded without moves")
                 Assert.Equal("loaded without moves", SQL.Get_String("select DESCRIPTION from SaveGames where ID=" & ID))
                 Assert.Equal(0, Count("select count(*) from KilledPawns where GME_ID=" & ID))
@@ -55,7 +55,7 @@ Public Class SaveGameTests
                 SetUpNewGame()
                 GameStage = "Idle"
                 OnDialog = Sub(f) CType(f, Restoregame).btn_restore.PerformClick()
-                Click(Frm(), "ToolStripMenuItem5_Click")
+                Click(Frm(), "LoadPreviousGameToolStripMenuItem_Click")
                 Assert.Equal(saved, Board())
                 Assert.Equal(history, String.Join(",", MoveHistory.Select(Function(m) m.Source.Name & ">" & m.Destination.Name & ":" & m.KillCount)))
                 Assert.Equal("pb_B03", KilledPawns(0).KillingField.Name)
