@@ -31,9 +31,9 @@ Module Init
     Public LogDir As String = ""
     Public DebugLogFile As String = ""
     Public DobbelstenenTotaal As Integer = 0
-    Public CurrenLevel1MAX As Integer = -1
-    Public CurrenLevel2MIN As Integer = -1
-    Public CurrenLevel3MAX As Integer = -1
+    Public CurrentLevel1MAX As Integer = -1
+    Public CurrentLevel2MIN As Integer = -1
+    Public CurrentLevel3MAX As Integer = -1
     Public SimulatedMove(0) As SimulatedMoveRecord
     Public DiceClickBeingProcessed As Boolean = False
     Public Waiting4Dice As Boolean = False

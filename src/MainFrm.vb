@@ -980,22 +980,22 @@ Public Class MainFrm
     End Sub
 
     Private Sub pb_draw_button_Click(sender As Object, e As EventArgs) Handles pb_draw_button.Click
-        Dim msg As MsgBoxResult, s As String, oonn As Integer
+        Dim msg As MsgBoxResult, s As String, OtherPlayer As Integer
 
         ' Any stage other than "Idle" lets a draw be offered, while the hover images react only to
         ' "Running".
         If Not Init.GameStage = "Idle" Then
             s = Init.PlayerSequence(Init.CurrentPlayer).myAlias & " offers a Draw."
-            ' oonn gets the index of the other player: 0 gives 1 and 1 gives 0. Any other
-            ' CurrentPlayer leaves oonn at its default of 0.
+            ' OtherPlayer gets the index of the other player: 0 gives 1 and 1 gives 0. Any other
+            ' CurrentPlayer leaves OtherPlayer at its default of 0.
             Select Case Init.CurrentPlayer
                 Case 0
-                    oonn = 1
+                    OtherPlayer = 1
                 Case 1
-                    oonn = 0
+                    OtherPlayer = 0
             End Select
 
-            s = s & vbCrLf & Init.PlayerSequence(oonn).myAlias & ", do you accept a draw?"
+            s = s & vbCrLf & Init.PlayerSequence(OtherPlayer).myAlias & ", do you accept a draw?"
             ' Only Yes accepts the draw; No and Cancel both lead to the denial message. A
             ' Yes/No/Cancel box never returns OK.
             msg = MsgBox(s, vbQuestion + vbYesNoCancel, "The game asks:")

@@ -240,9 +240,6 @@ Module MainMod
     End Sub
 
     Public Sub DoBoardMouseUp(sender As Object, e As System.Windows.Forms.MouseEventArgs)
-        Dim curPawn As PictureBox = CType(sender, PictureBox)
-
-
     End Sub
 
     ''' <summary>
@@ -864,8 +861,6 @@ Module MainMod
         ' Get a StackTrace object for the exception
         Dim st As StackTrace
 
-
-        st = New StackTrace(True)
         ' Frame 0 of the exception's trace is where it was thrown. GetFileLineNumber gives 0 when
         ' no line information is available.
         st = New StackTrace(ex, True)

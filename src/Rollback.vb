@@ -18,9 +18,6 @@ Public Class Rollback
     End Sub
 
     Private Sub SelecteerRestorePoint()
-        'Store selection status
-        Dim LastInx As Integer
-        Dim selinx As Integer
         lv.Items.Clear()
         Dim pb As PictureBox = Nothing
         ' With no history there is nothing to list, so Rollback stays disabled.
@@ -50,7 +47,6 @@ Public Class Rollback
         lv.Focus()
         lv.FocusedItem = lv.Items(0)
         lv.Select()
-        LastInx = lv.Items.Count - 1
 
         If lv.SelectedItems.Count <> 0 Then
             itm = lv.SelectedItems.Item(0)
@@ -168,28 +164,17 @@ Public Class Rollback
     Private Sub btn_undo_Click(sender As System.Object, e As System.EventArgs) Handles btn_undo.Click
         Dim NewMovHistoryRecList As MoveHistoryRecord()
 
-        Dim lastinx As Integer
         Dim RestorepointOK As Boolean
         Dim ErrorMsg As String
 
 
         'Set pointers
-        Dim SelectedColor As String = ""
         Dim SelectedPlayerInx As Integer = -1
         Dim SelectedPawnInx As Integer = -1
-        lastinx = -1
 
         Dim pb As PictureBox = Nothing
-        Dim pbD As PictureBox = Nothing
+        Dim pbDestination As PictureBox
 
-        Dim pawn As PictureBox
-        Dim rood As PictureBox
-
-        Dim NewKlop As New KilledPawnsRecord()
-
-        Dim FromRow As Integer = -1
-        Dim ToRow As Integer = -1
-        Dim TotaalRij As Integer = -1
         Dim InxMark As Integer = -1
 
         Dim i As Integer
@@ -241,34 +226,31 @@ Public Class Rollback
         'Reset History
         For i = MoveHistory.Length - 1 To StartFromMoveHistoryRec Step -1
 
-
-            pawn = Nothing
-
             'Set pointers
             SelectedPawnInx = Init.MoveHistory(i).PawnInx
             SelectedPlayerInx = Init.MoveHistory(i).PlayerInx
             pb = Init.MoveHistory(i).Source
-            rood = Init.MoveHistory(i).Destination
+            pbDestination = Init.MoveHistory(i).Destination
             ' The pawn picture moves back from the destination to the source, so its colour need
             ' not be known here.
-            pb.Image = rood.Image
+            pb.Image = pbDestination.Image
             ' A square's Tag names the start position of the pawn on it, and an empty Tag marks it
             ' free. ReviveKilledPawns uses the same convention.
             pb.Tag = Init.Pawns(SelectedPawnInx).MyStartPosition.Name
 
             'Remove Destination
-            rood.Image = Nothing
-            rood.Tag = ""
+            pbDestination.Image = Nothing
+            pbDestination.Tag = ""
             'Set new location
             Pawns(SelectedPawnInx).MyCurrentLocation = pb
 
 
             If Init.Debugrun Then MainMod.WriteLog("Rollback PawnInx=" & Init.MoveHistory(i).PawnInx)
             If Init.Debugrun Then MainMod.WriteLog("Rollback Pbsource.name=" & pb.Name)
-            If Init.Debugrun Then MainMod.WriteLog("Rollback pbDestination.name=" & rood.Name)
-            If Init.Debugrun Then MainMod.WriteLog("Rollback pbDestination.tag=" & rood.Tag)
+            If Init.Debugrun Then MainMod.WriteLog("Rollback pbDestination.name=" & pbDestination.Name)
+            If Init.Debugrun Then MainMod.WriteLog("Rollback pbDestination.tag=" & pbDestination.Tag)
             If Init.Debugrun Then MainMod.WriteLog("Rollback Pbsource.tag=" & pb.Tag)
-            If Init.Debugrun Then MainMod.WriteLog("[RollBack] terugzetten pawn van " & rood.Name & " naar " & pb.Name)
+            If Init.Debugrun Then MainMod.WriteLog("[RollBack] terugzetten pawn van " & pbDestination.Name & " naar " & pb.Name)
             If Init.Debugrun Then MainMod.WriteLog("Rollback ------------------")
 
 
@@ -390,8 +372,8 @@ Public Class Rollback
 
     Private Sub ReviveKilledPawns(ByVal MoveInx As Integer)
         Dim PawnInx As Integer = 0
-        Dim WasteBin As PictureBox = Nothing
-        Dim FailedPawnsRecord() As KilledPawnsRecord
+        Dim KillingField As PictureBox = Nothing
+        Dim RemainingKilledPawns() As KilledPawnsRecord
         Dim RecInx As Integer = -1
 
         If Init.Debugrun Then MainMod.WriteLog("[RollBack-ReviveKilledPawns] start")
@@ -403,18 +385,18 @@ Public Class Rollback
             If Init.KilledPawns(i).MoveInx = MoveInx Then
                 PawnInx = Init.KilledPawns(i).PawnInx
                 If Init.Debugrun Then MainMod.WriteLog("[RollBack-ReviveKilledPawns] Gevonden Killed pawninx= " & PawnInx)
-                WasteBin = Init.KilledPawns(i).KillingField
+                KillingField = Init.KilledPawns(i).KillingField
 
                 If Init.Pawns(PawnInx).MyColor = "Red" Then
-                    WasteBin.Image = graphics.pb_red.Image
+                    KillingField.Image = graphics.pb_red.Image
                 Else
-                    WasteBin.Image = graphics.pb_yellow.Image
+                    KillingField.Image = graphics.pb_yellow.Image
                 End If
 
-                WasteBin.Tag = Init.Pawns(PawnInx).MyStartPosition.Name
-                If Init.Debugrun Then MainMod.WriteLog("[RollBack-ReviveKilledPawns] terugzetten van WasteBin naar " & WasteBin.Name)
+                KillingField.Tag = Init.Pawns(PawnInx).MyStartPosition.Name
+                If Init.Debugrun Then MainMod.WriteLog("[RollBack-ReviveKilledPawns] terugzetten van WasteBin naar " & KillingField.Name)
 
-                Init.Pawns(PawnInx).MyCurrentLocation = WasteBin
+                Init.Pawns(PawnInx).MyCurrentLocation = KillingField
                 ' -1 marks the entry as revived so the next loop drops it. RecNums start at 0, so
                 ' -1 never matches a real move.
                 Init.KilledPawns(i).MoveInx = -1
@@ -424,19 +406,19 @@ Public Class Rollback
         'Now reset killedpawns list
         For i As Integer = 0 To Init.KilledPawns.Length - 1
             If Init.KilledPawns(i).MoveInx <> -1 Then
-                If FailedPawnsRecord Is Nothing Then
+                If RemainingKilledPawns Is Nothing Then
                     RecInx = 0
-                    ReDim FailedPawnsRecord(0)
+                    ReDim RemainingKilledPawns(0)
                 Else
                     RecInx += 1
-                    ReDim Preserve FailedPawnsRecord(RecInx)
+                    ReDim Preserve RemainingKilledPawns(RecInx)
                 End If
-                FailedPawnsRecord(RecInx) = Init.KilledPawns(i)
+                RemainingKilledPawns(RecInx) = Init.KilledPawns(i)
             End If
         Next
         ' If every entry was revived, KilledPawns becomes Nothing rather than an empty array,
         ' which is what the Nothing test in MakeRestorePoint expects.
-        Init.KilledPawns = FailedPawnsRecord
+        Init.KilledPawns = RemainingKilledPawns
         Init.KilledPawnInx = RecInx
         If Init.Debugrun Then MainMod.WriteLog("[RollBack-ReviveKilledPawns] einde")
     End Sub

@@ -588,7 +588,7 @@ Module SQL
     ''' the last number handed out.
     ''' </summary>
     Public Function GME_SEQ1_NEXTVAL() As Integer
-        Dim MaxNexvalInDB As Integer = -1
+        Dim MaxNextvalInDB As Integer = -1
         Dim NextVal As Integer = -1
         Try
 
@@ -602,14 +602,14 @@ Module SQL
 
             If dr.HasRows Then
                 If Not IsDBNull(dr(0)) Then
-                    MaxNexvalInDB = CInt(dr(0))
+                    MaxNextvalInDB = CInt(dr(0))
                 Else
-                    MaxNexvalInDB = 0
+                    MaxNextvalInDB = 0
                 End If
             Else
-                MaxNexvalInDB = 0
+                MaxNextvalInDB = 0
             End If
-            NextVal = MaxNexvalInDB + 1
+            NextVal = MaxNextvalInDB + 1
             ' The command object is reused for the insert, so its reader is closed first.
             dr.Close()
             cmd.CommandText = "insert into GME_SEQ1 (NEXTVAL) values (" + CStr(NextVal) + ");"
